@@ -54,10 +54,10 @@ Partial Class Orb
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.Purple
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.ClientSize = New System.Drawing.Size(54, 54)
         Me.ControlBox = False
         Me.Controls.Add(Me.pbOrb)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.Name = "Orb"

@@ -7,7 +7,7 @@ Public Class Settings
         My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\W7SBA\", v, s)
     End Sub
 
-    Dim D As String = Environment.GetEnvironmentVariable("windir", System.EnvironmentVariableTarget.Machine)
+    Dim D As String = Environment.GetEnvironmentVariable("windir", System.EnvironmentVariableTarget.Process)
     Private Sub Settings_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If My.Computer.FileSystem.FileExists(D + "\w7sba\current.gif") Then
             pbOrb.ImageLocation = D + "\w7sba\current.gif"
