@@ -1,13 +1,30 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Each test starts from a fresh stand-in Windows folder (made again by stubs/windows, which is on PATH)
-''' and a fresh HKLM\Software\W7SBA, and closes the forms it opened.
+''' Each test starts from a fresh stand-in Windows folder (made again by stubs/windows, which is on PATH),
+''' a fresh HKLM\Software\W7SBA and no Run value, and ends when the batches it shelled are done.
 ''' </summary>
 Public MustInherit Class HostTest
     Implements IDisposable
 
+    Protected Const Key = "HKEY_LOCAL_MACHINE\Software\W7SBA"
+    Protected Const RunKey = "Software\Microsoft\Windows\CurrentVersion\Run"
     Protected ReadOnly Windir As String = Environment.GetEnvironmentVariable("windir")
+
+    Protected Sub New()
+        If Directory.Exists(Windir) Then Directory.Delete(Windir, True)
+        Process.Start("windows", "true").WaitForExit()
+        Registry.LocalMachine.DeleteSubKeyTree("Software\W7SBA", False)
+        Registry.LocalMachine.CreateSubKey(RunKey).DeleteValue("W7SBA", False)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        WaitForBatches()
+        For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
+            form.Close()
+        Next
+    End Sub
+
     ''' <summary>The program's default form instances, as its own forms reach each other.</summary>
     Friend ReadOnly Property Forms As Global.W7SBA.My.MyProject.MyForms
         Get
@@ -15,35 +32,36 @@ Public MustInherit Class HostTest
         End Get
     End Property
 
-    Protected Sub New()
-        If Directory.Exists(Windir) Then Directory.Delete(Windir, True)
-        Process.Start("windows", "true").WaitForExit()
-        Registry.LocalMachine.DeleteSubKeyTree("Software\W7SBA", False)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
-            form.Close()
-        Next
-    End Sub
-
-    Protected Function Stored(ByVal name As String) As Object
-        Return Registry.GetValue("HKEY_LOCAL_MACHINE\Software\W7SBA", name, Nothing)
-    End Function
-
     Protected Function Host(ByVal name As String) As String
         Return Path.Combine(Windir, name)
     End Function
 
-    ''' <summary>Waits for what a shelled batch does, up to tenths of a second.</summary>
-    Protected Shared Function WaitFor(ByVal done As Func(Of Boolean), Optional ByVal tenths As Integer = 100) As Boolean
-        For i = 1 To tenths
+    ''' <summary>Whether a shelled line runs in stubs/CMD now.</summary>
+    Protected Shared Function BatchRunning() As Boolean
+        Dim pgrep = Process.Start("pgrep", "-x CMD")
+        pgrep.WaitForExit()
+        Return pgrep.ExitCode = 0
+    End Function
+
+    ''' <summary>Waits up to ten seconds, with the forms' events handled meanwhile, until done.</summary>
+    Protected Shared Sub WaitFor(ByVal done As Func(Of Boolean))
+        For i = 1 To 100
             Application.DoEvents()
-            If done() Then Return True
+            If done() Then Return
             Threading.Thread.Sleep(100)
         Next
-        Return done()
-    End Function
+        Assert.Fail("still waiting after ten seconds")
+    End Sub
+
+    ''' <summary>Waits until the shelled lines are done.</summary>
+    Protected Shared Sub WaitForBatches()
+        WaitFor(Function() Not BatchRunning())
+    End Sub
+
+    ''' <summary>Raises an event as a click or a dialog would, through the member that raises it.</summary>
+    Protected Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {e})
+    End Sub
 
     ''' <summary>A stand-in explorer.exe (a tar archive) unpacked into a new folder.</summary>
     Protected Shared Function Unpacked(ByVal archive As String) As String

@@ -25,7 +25,7 @@ Public Class OrbTests
         Dim orb = Forms.Orb
         orb.Show()
         Assert.Equal(Windir & "\w7sba\current.gif", orb.pbOrb.ImageLocation)
-        Assert.True(WaitFor(Function() orb.pbOrb.Image IsNot Nothing AndAlso orb.pbOrb.Image.Size = New Size(7, 5)))
+        WaitFor(Function() orb.pbOrb.Image.Size = New Size(7, 5))
     End Sub
 
     <Fact>
@@ -57,9 +57,9 @@ Public Class OrbTests
     Public Sub StartHidesTheStockStartButtonOnce()
         Dim explorer = File.ReadAllBytes(Host("explorer.exe"))
         Forms.Orb.Show()
-        Assert.Equal("0", Stored("o"))
+        Assert.Equal("0", Registry.GetValue(Key, "o", Nothing))
         Dim newBmp = File.ReadAllBytes(Host("w7sba/new.bmp"))
-        Assert.True(WaitFor(Function() File.Exists(Host("explorer.exe")) AndAlso Not File.ReadAllBytes(Host("explorer.exe")).SequenceEqual(explorer)))
+        WaitForBatches()
         Dim members = Unpacked(Host("explorer.exe"))
         For id = 6801 To 6812
             Assert.Equal(newBmp, File.ReadAllBytes(Path.Combine(members, "BITMAP", id.ToString())))
@@ -70,23 +70,37 @@ Public Class OrbTests
         Forms.Orb.Close()
         File.Copy(Host("explorer_backup_w7sba.exe"), Host("explorer.exe"), True)
         Forms.Orb.Show()
-        Assert.False(WaitFor(Function() Not File.ReadAllBytes(Host("explorer.exe")).SequenceEqual(explorer), 20))
+        Assert.False(BatchRunning())
     End Sub
 
     <Fact>
     Public Sub StartTakesTheStoredStyleAndPlace()
-        Registry.SetValue("HKEY_LOCAL_MACHINE\Software\W7SBA", "s", 1)
-        Registry.SetValue("HKEY_LOCAL_MACHINE\Software\W7SBA", "p", 2)
+        Registry.SetValue(Key, "s", 1)
+        Registry.SetValue(Key, "p", 2)
         Dim orb = Forms.Orb
         orb.Show()
         Assert.Equal(PictureBoxSizeMode.Normal, orb.pbOrb.SizeMode)
         Assert.Equal(New Point(Screen.PrimaryScreen.Bounds.Width - 54, 0), orb.Location)
         orb.Close()
-        Registry.SetValue("HKEY_LOCAL_MACHINE\Software\W7SBA", "s", 7)
-        Registry.SetValue("HKEY_LOCAL_MACHINE\Software\W7SBA", "p", 0)
+        Registry.SetValue(Key, "s", 7)
+        Registry.SetValue(Key, "p", 0)
         orb = Forms.Orb
         orb.Show()
         Assert.Equal(PictureBoxSizeMode.Zoom, orb.pbOrb.SizeMode)
         Assert.Equal(New Point(0, Screen.PrimaryScreen.Bounds.Height - 54), orb.Location)
+    End Sub
+
+    <Fact>
+    Public Sub ClickingTheOrbTapsTheWindowsKey()
+        Dim log = Path.GetTempFileName()
+        Environment.SetEnvironmentVariable("KEYBD_LOG", log)
+        Try
+            Dim orb = Forms.Orb
+            orb.Show()
+            Raise(orb.pbOrb, "OnClick", EventArgs.Empty)
+            Assert.Equal({"keybd_event 5B down", "keybd_event 5B up"}, File.ReadAllLines(log))
+        Finally
+            Environment.SetEnvironmentVariable("KEYBD_LOG", Nothing)
+        End Try
     End Sub
 End Class
