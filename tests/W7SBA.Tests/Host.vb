@@ -63,6 +63,12 @@ Public MustInherit Class HostTest
         target.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(target, {e})
     End Sub
 
+    Protected Shared Sub SaveGif(ByVal file As String, ByVal width As Integer, ByVal height As Integer)
+        Using gif As New Bitmap(width, height)
+            gif.Save(file, Imaging.ImageFormat.Gif)
+        End Using
+    End Sub
+
     ''' <summary>A stand-in explorer.exe (a tar archive) unpacked into a new folder.</summary>
     Protected Shared Function Unpacked(ByVal archive As String) As String
         Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName

@@ -19,9 +19,7 @@ Public Class OrbTests
     <Fact>
     Public Sub StartShowsCurrentGifWhereItExists()
         Directory.CreateDirectory(Host("w7sba"))
-        Using gif As New Bitmap(7, 5)
-            gif.Save(Host("w7sba/current.gif"), Imaging.ImageFormat.Gif)
-        End Using
+        SaveGif(Host("w7sba/current.gif"), 7, 5)
         Dim orb = Forms.Orb
         orb.Show()
         Assert.Equal(Windir & "\w7sba\current.gif", orb.pbOrb.ImageLocation)

@@ -22,9 +22,7 @@ Public Class SettingsTests
     <Fact>
     Public Sub SettingsShowsWhatIsStored()
         Directory.CreateDirectory(Host("w7sba"))
-        Using gif As New Bitmap(7, 5)
-            gif.Save(Host("w7sba/current.gif"), Imaging.ImageFormat.Gif)
-        End Using
+        SaveGif(Host("w7sba/current.gif"), 7, 5)
         Registry.SetValue(Key, "s", 2)
         Registry.SetValue(Key, "p", 3)
         Registry.SetValue("HKEY_LOCAL_MACHINE\" & RunKey, "W7SBA", "W7SBA.exe")
@@ -42,9 +40,7 @@ Public Class SettingsTests
     <Fact>
     Public Sub SelectOrbSavesTheGifAndApplyShowsIt()
         Dim chosen = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".gif")
-        Using gif As New Bitmap(9, 4)
-            gif.Save(chosen, Imaging.ImageFormat.Gif)
-        End Using
+        SaveGif(chosen, 9, 4)
         Dim settings = OpenSettings()
         settings.oFile.FileName = chosen
         Raise(settings.oFile, "OnFileOk", New ComponentModel.CancelEventArgs())
