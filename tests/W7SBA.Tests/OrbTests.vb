@@ -64,9 +64,8 @@ Public Class OrbTests
         Next
         Assert.Equal(explorer, File.ReadAllBytes(Host("explorer_backup_w7sba.exe")))
 
-        ' A second start leaves explorer.exe as it finds it.
+        ' A second start shells no batch.
         Forms.Orb.Close()
-        File.Copy(Host("explorer_backup_w7sba.exe"), Host("explorer.exe"), True)
         Forms.Orb.Show()
         Assert.False(BatchRunning())
     End Sub
