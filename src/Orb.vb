@@ -1,7 +1,7 @@
 Imports System.Windows.Forms.Form
 Imports Microsoft.Win32
 Public Class Orb
-    Public Declare Sub keybd_event Lib "user32.dll" (ByVal bVk As Byte, ByVal bScan As Byte, ByVal dwFlags As Long, ByVal dwExtraInfo As Long)
+    Public Declare Sub keybd_event Lib "user32.dll" (ByVal bVk As Byte, ByVal bScan As Byte, ByVal dwFlags As Integer, ByVal dwExtraInfo As IntPtr)
     Dim windir As String = Environment.GetEnvironmentVariable("windir", EnvironmentVariableTarget.Process)
     Private Sub Orb_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If My.Computer.FileSystem.FileExists(windir + "\w7sba\current.gif") Then
