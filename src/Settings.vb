@@ -39,9 +39,8 @@ Public Class Settings
     End Sub
 
     Private Sub oFile_FileOk(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles oFile.FileOk
-        ' The chosen file is re-saved over current.gif rather than referenced in place.
-        Dim img = Image.FromFile(oFile.FileName)
-        img.Save(D + "\w7sba\current.gif")
+        ' The chosen file is copied over current.gif rather than referenced in place.
+        FileCopy(oFile.FileName, D + "\w7sba\current.gif")
         pbOrb.ImageLocation = D + "\w7sba\current.gif"
     End Sub
 

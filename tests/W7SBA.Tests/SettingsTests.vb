@@ -44,10 +44,8 @@ Public Class SettingsTests
         Dim settings = OpenSettings()
         settings.oFile.FileName = chosen
         Raise(settings.oFile, "OnFileOk", New ComponentModel.CancelEventArgs())
-        Using saved = Image.FromFile(Host("w7sba/current.gif"))
-            Assert.Equal(Imaging.ImageFormat.Gif.Guid, saved.RawFormat.Guid)
-            Assert.Equal(New Size(9, 4), saved.Size)
-        End Using
+        ' Copied as it is: a GIF encoder may keep only the current frame of an animation.
+        Assert.Equal(File.ReadAllBytes(chosen), File.ReadAllBytes(Host("w7sba/current.gif")))
         WaitFor(Function() settings.pbOrb.Image.Size = New Size(9, 4))
         settings.bApply.PerformClick()
         WaitFor(Function() Forms.Orb.pbOrb.Image.Size = New Size(9, 4))
