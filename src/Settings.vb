@@ -7,10 +7,10 @@ Public Class Settings
         My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\W7SBA\", v, s)
     End Sub
 
-    Dim D As String = Environment.GetEnvironmentVariable("windir", System.EnvironmentVariableTarget.Process)
+    Dim windir As String = Environment.GetEnvironmentVariable("windir", System.EnvironmentVariableTarget.Process)
     Private Sub Settings_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        If My.Computer.FileSystem.FileExists(D + "\w7sba\current.gif") Then
-            pbOrb.ImageLocation = D + "\w7sba\current.gif"
+        If My.Computer.FileSystem.FileExists(windir + "\w7sba\current.gif") Then
+            pbOrb.ImageLocation = windir + "\w7sba\current.gif"
         End If
         Select Case Val(My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\W7SBA\", "s", ""))
             Case "0"
@@ -40,13 +40,13 @@ Public Class Settings
 
     Private Sub oFile_FileOk(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles oFile.FileOk
         ' The chosen file is copied over current.gif rather than referenced in place.
-        FileCopy(oFile.FileName, D + "\w7sba\current.gif")
-        pbOrb.ImageLocation = D + "\w7sba\current.gif"
+        FileCopy(oFile.FileName, windir + "\w7sba\current.gif")
+        pbOrb.ImageLocation = windir + "\w7sba\current.gif"
     End Sub
 
     Private Sub bRestoreOrb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bRestoreOrb.Click
         ' Shell does not wait for restore.bat, so the registry write and the close run right away.
-        Shell(D & "\W7SBA\restore.bat", AppWinStyle.MinimizedFocus, False, -1)
+        Shell(windir & "\W7SBA\restore.bat", AppWinStyle.MinimizedFocus, False, -1)
         My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\W7SBA\", "o", "1")
         Me.Close()
     End Sub
