@@ -3,8 +3,8 @@ Public Class Settings
     ''' The value comes first and the name second. Values are written as integers, unlike "o" below,
     ''' which is written as a string.
     ''' </summary>
-    Private Sub RegSet(ByVal s As Integer, ByVal v As String)
-        My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\W7SBA\", v, s)
+    Private Sub RegSet(ByVal value As Integer, ByVal name As String)
+        My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\W7SBA\", name, value)
     End Sub
 
     Dim windir As String = Environment.GetEnvironmentVariable("windir", System.EnvironmentVariableTarget.Process)
