@@ -22,7 +22,7 @@ Public Class Orb
             ' Explorer must be killed and its file taken over and deleted before rh.exe can save
             ' the edited copy under that name. The two-character line (e.g. "C:") switches drive
             ' so the cd works.
-            My.Computer.FileSystem.WriteAllText(windir + "\w7sba\change.bat", "taskkill /f /im explorer.exe" & vbCrLf & "takeown /f " & windir & "\explorer.exe && icacls " & windir & "\explorer.exe /grant administrators:F" & vbCrLf & "del " & windir & "\explorer.exe" & vbCrLf & windir.ToString.Substring(0, 2) & vbCrLf & "cd " & windir & "\w7sba\" & vbCrLf & "rh.exe -script scr" & vbCrLf & "start explorer.exe", False, System.Text.Encoding.ASCII)
+            My.Computer.FileSystem.WriteAllText(windir + "\w7sba\change.bat", "taskkill /f /im explorer.exe" & vbCrLf & "takeown /f " & windir & "\explorer.exe && icacls " & windir & "\explorer.exe /grant administrators:F" & vbCrLf & "del " & windir & "\explorer.exe" & vbCrLf & windir.Substring(0, 2) & vbCrLf & "cd " & windir & "\w7sba\" & vbCrLf & "rh.exe -script scr" & vbCrLf & "start explorer.exe", False, System.Text.Encoding.ASCII)
             My.Computer.FileSystem.WriteAllText(windir + "\w7sba\restore.bat", "taskkill /f /im explorer.exe" & vbCrLf & "takeown /f " & windir & "\explorer.exe && icacls " & windir & "\explorer.exe /grant administrators:F" & vbCrLf & "del " & windir & "\explorer.exe" & vbCrLf & "copy " & windir & "\explorer_backup_w7sba.exe " & windir & "\explorer.exe" & vbCrLf & "start explorer.exe", False, System.Text.Encoding.ASCII)
             My.Resources.blank.Save(windir + "\w7sba\new.bmp")
             My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\Software\W7SBA\", "", "1")
