@@ -28,10 +28,10 @@ Public Class Settings
         cbPosition.SelectedIndex = Val(My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\W7SBA\", "p", ""))
         ' A non-empty Run entry counts as enabled. Checking the box here raises CheckedChanged,
         ' which rewrites the entry with the current executable path.
-        If Not My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Microsoft\Windows\CurrentVersion\Run", "W7SBA", "") = "" Then cbStartup.Checked = 1
+        If Not My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\Software\Microsoft\Windows\CurrentVersion\Run", "W7SBA", "") = "" Then cbStartup.Checked = True
         ' Video mode is not stored in the registry. It is inferred from whether Orb's timer is
         ' running.
-        If Not Orb.Timer.Enabled Then cbVideo.Checked = 1
+        If Not Orb.Timer.Enabled Then cbVideo.Checked = True
     End Sub
 
     Private Sub bSelectOrb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bSelectOrb.Click
