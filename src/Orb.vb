@@ -56,11 +56,11 @@ Public Class Orb
         End Select
     End Sub
     Private Sub pbOrb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbOrb.Click
-        ' &H5B is the left Windows key. Pressing and then releasing it (&H2 is the key-up flag)
-        ' opens the Start menu as if the key were tapped. Without the second call the key would
+        ' Pressing and then releasing the left Windows key (&H2 is the key-up flag) opens the
+        ' Start menu as if the key were tapped. Without the second call the key would
         ' stay down.
-        Orb.keybd_event(&H5B, 0, 0, 0)
-        Orb.keybd_event(&H5B, 0, &H2, 0)
+        Orb.keybd_event(Keys.LWin, 0, 0, 0)
+        Orb.keybd_event(Keys.LWin, 0, &H2, 0)
     End Sub
     Private Sub TrayIcon_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrayIcon.Click
         ' The application runs until all forms close, so closing this form does not exit while
