@@ -23,7 +23,7 @@ Partial Class Settings
         Me.oFile = New System.Windows.Forms.OpenFileDialog()
         Me.bSelectOrb = New System.Windows.Forms.Button()
         Me.pbOrb = New System.Windows.Forms.PictureBox()
-        Me.pD = New System.Windows.Forms.Panel()
+        Me.pDev = New System.Windows.Forms.Panel()
         Me.lllDev = New System.Windows.Forms.LinkLabel()
         Me.llDev = New System.Windows.Forms.Label()
         Me.pbDev = New System.Windows.Forms.PictureBox()
@@ -37,7 +37,7 @@ Partial Class Settings
         Me.cbPosition = New System.Windows.Forms.ComboBox()
         Me.cbVideo = New System.Windows.Forms.CheckBox()
         CType(Me.pbOrb, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.pD.SuspendLayout()
+        Me.pDev.SuspendLayout()
         CType(Me.pbDev, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
@@ -66,15 +66,15 @@ Partial Class Settings
         Me.pbOrb.TabIndex = 2
         Me.pbOrb.TabStop = False
         '
-        'pD
+        'pDev
         '
-        Me.pD.Controls.Add(Me.lllDev)
-        Me.pD.Controls.Add(Me.llDev)
-        Me.pD.Controls.Add(Me.pbDev)
-        Me.pD.Location = New System.Drawing.Point(12, 144)
-        Me.pD.Name = "pD"
-        Me.pD.Size = New System.Drawing.Size(165, 50)
-        Me.pD.TabIndex = 9
+        Me.pDev.Controls.Add(Me.lllDev)
+        Me.pDev.Controls.Add(Me.llDev)
+        Me.pDev.Controls.Add(Me.pbDev)
+        Me.pDev.Location = New System.Drawing.Point(12, 144)
+        Me.pDev.Name = "pDev"
+        Me.pDev.Size = New System.Drawing.Size(165, 50)
+        Me.pDev.TabIndex = 9
         '
         'lllDev
         '
@@ -202,7 +202,7 @@ Partial Class Settings
         Me.Controls.Add(Me.bApply)
         Me.Controls.Add(Me.llStyle)
         Me.Controls.Add(Me.cbStyle)
-        Me.Controls.Add(Me.pD)
+        Me.Controls.Add(Me.pDev)
         Me.Controls.Add(Me.pbOrb)
         Me.Controls.Add(Me.bSelectOrb)
         Me.Font = New System.Drawing.Font("Segoe UI Semibold", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -217,8 +217,8 @@ Partial Class Settings
         Me.Text = "Windows 7 Start Button Animator"
         Me.TopMost = True
         CType(Me.pbOrb, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.pD.ResumeLayout(False)
-        Me.pD.PerformLayout()
+        Me.pDev.ResumeLayout(False)
+        Me.pDev.PerformLayout()
         CType(Me.pbDev, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
@@ -227,7 +227,7 @@ Partial Class Settings
     Friend WithEvents oFile As System.Windows.Forms.OpenFileDialog
     Friend WithEvents bSelectOrb As System.Windows.Forms.Button
     Friend WithEvents pbOrb As System.Windows.Forms.PictureBox
-    Friend WithEvents pD As System.Windows.Forms.Panel
+    Friend WithEvents pDev As System.Windows.Forms.Panel
     Friend WithEvents lllDev As System.Windows.Forms.LinkLabel
     Friend WithEvents llDev As System.Windows.Forms.Label
     Friend WithEvents pbDev As System.Windows.Forms.PictureBox
